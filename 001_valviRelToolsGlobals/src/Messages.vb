@@ -69,6 +69,20 @@ Public Module Messages
         File = 1
         Message = 2
         EventViewer = 3
+        Information
+        Console
+        [Error]
+        Normal
+        LogWarning
+        LogFile
+    End Enum
+
+    Public Enum ViewEventAction
+        ClearEvents
+        CreateEvent
+        DeleteEvent
+        DeleteEventSource
+        readEventLogs
     End Enum
 
     ''' <summary>

@@ -644,7 +644,7 @@ Partial Public Class frm_Main
                                     readTime = CDate(reg2.ReadRegKey(strDay))
                                     timeValue = New DateTime(Year(Now), _
                                                              Month(Now), _
-                                                             Day(Now), _
+                                                             Microsoft.VisualBasic.Day(Now), _
                                                              Hour(readTime), _
                                                              Minute(readTime), _
                                                              Second(readTime))
@@ -685,7 +685,7 @@ Partial Public Class frm_Main
                                     readTime = CDate(reg2.ReadRegKey(strDay))
                                     timeValue = New DateTime(Year(Now), _
                                                              Month(Now), _
-                                                             Day(Now), _
+                                                             Microsoft.VisualBasic.Day(Now), _
                                                              Hour(readTime), _
                                                              Minute(readTime), _
                                                              Second(readTime))

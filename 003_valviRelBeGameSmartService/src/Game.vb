@@ -120,7 +120,7 @@ Public Class Game
         End Get
     End Property
 
-    Protected Property MessageAlert() As String
+    Public Property MessageAlert() As String
         Get
             Return _MessageAlert
         End Get
@@ -272,7 +272,7 @@ Public Class Game
     ''' The getter returns milliseconds, but the setter takes minutes and updates the running
     ''' timer straight away.
     ''' </summary>
-    Protected Property TimerInterval() As Double
+    Public Property TimerInterval() As Double
         Get
             Return _TimerInterval * 60000
         End Get
