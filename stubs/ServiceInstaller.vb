@@ -1,6 +1,8 @@
-' Stand-in for the Windows service control manager's installer (System.ServiceProcess.ServiceInstaller)
-' on Mono, where it is not implemented: Install writes the service's entry in the SCM's database,
-' the registry key HKLM\SYSTEM\CurrentControlSet\Services\<name>, and Uninstall deletes it.
+' Stand-in for the Windows service control manager's installers (System.ServiceProcess's
+' ServiceInstaller and ServiceProcessInstaller) on Mono, where they are not implemented:
+' ServiceInstaller.Install writes the service's entry in the SCM's database, the registry key
+' HKLM\SYSTEM\CurrentControlSet\Services\<name>, and Uninstall deletes it. ServiceProcessInstaller
+' only holds the account the service runs under; there is no account to set up here.
 Imports Microsoft.Win32
 
 Namespace Global.System.ServiceProcess
@@ -26,6 +28,15 @@ Namespace Global.System.ServiceProcess
             MyBase.Uninstall(savedState)
             Registry.LocalMachine.DeleteSubKeyTree(ServiceController.ServicesKey & ServiceName, False)
         End Sub
+
+    End Class
+
+    Public Class ServiceProcessInstaller
+        Inherits Global.System.Configuration.Install.Installer
+
+        Public Property Account As ServiceAccount
+        Public Property Password As String
+        Public Property Username As String
 
     End Class
 

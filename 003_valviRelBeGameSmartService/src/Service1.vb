@@ -341,11 +341,11 @@ Public Class Service1
 
                     Next
 
-                    ' Subkey names are day numbers: "1" becomes DayOfWeek.Monday and "0" becomes
-                    ' Sunday.
-                    For Each WeekDay As String In ApplicationRegistry.GetSubKeyList
+                    ' Subkey names below Schedule are day numbers: "1" becomes DayOfWeek.Monday and "0"
+                    ' becomes Sunday.
+                    For Each WeekDay As String In New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", RegistryPath & "\" & sApplication & "\Schedule").GetSubKeyList
 
-                        Dim scheduleReg As New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", RegistryPath & "\" & sApplication & "\" & WeekDay)
+                        Dim scheduleReg As New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", RegistryPath & "\" & sApplication & "\Schedule\" & WeekDay)
 
                         ' Resetting stops values from the previous weekday leaking into days that
                         ' lack them.
