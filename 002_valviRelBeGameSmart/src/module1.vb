@@ -163,10 +163,21 @@ Module Module1
 
     End Sub
 
+    ''' <summary>
+    ''' Puts back, for ctr and every control below it, the Text and the tooltip that tmpResources
+    ''' holds for the control's name ("$this" for the form); a text box keeps the text typed in it.
+    ''' </summary>
     Public Sub SetText2Control(ByVal ctr As Control)
         Dim tmpText As String
         Try
-
+            Dim resourceName As String = If(TypeOf ctr Is Form, "$this", ctr.Name)
+            tmpText = tmpResources.GetString(resourceName & ".Text")
+            If tmpText IsNot Nothing AndAlso Not TypeOf ctr Is TextBoxBase Then ctr.Text = tmpText
+            tmpText = tmpResources.GetString(resourceName & ".ToolTip")
+            If tmpText IsNot Nothing Then ToolTip1.SetToolTip(ctr, tmpText)
+            For Each child As Control In ctr.Controls
+                SetText2Control(child)
+            Next
         Catch ex As Exception
             LogMessage(ex, "Module1.SetText2Control", LogStyles.Information, "valviRel")
         Finally
