@@ -25,9 +25,14 @@ Namespace Global.System.ServiceProcess
             End Using
         End Function
 
+        ''' <summary>
+        ''' /tmp/&lt;name&gt;.lock; the name is matched ignoring case, as the SCM matches service names
+        ''' (Mono's registry gives key names in lower case).
+        ''' </summary>
         Private ReadOnly Property LockFile As String
             Get
-                Return "/tmp/" & ServiceName & ".lock"
+                Dim existing As String = Directory.GetFiles("/tmp", "*.lock").FirstOrDefault(Function(f) Path.GetFileName(f).ToLower = ServiceName.ToLower & ".lock")
+                Return If(existing, "/tmp/" & ServiceName & ".lock")
             End Get
         End Property
 

@@ -61,20 +61,32 @@ Friend Module TestSupport
     Friend MessageAnswer As DialogResult = DialogResult.Yes
     Friend ReadOnly Shown As New List(Of String)
     Private WithEvents Answerer As Timer
+    Private ReadOnly answered As New HashSet(Of Form)
 
+    ''' <summary>Answers on the calling thread, the one whose windows the timer sees.</summary>
     Friend Sub StartAnswering()
-        If Answerer Is Nothing Then Answerer = New Timer With {.Interval = 100}
+        If Answerer IsNot Nothing Then Answerer.Stop()
+        Answerer = New Timer With {.Interval = 100}
         Answerer.Start()
     End Sub
 
     Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
         For Each open As Form In Application.OpenForms.Cast(Of Form).ToList
-            If TypeOf open Is frm_Login AndAlso open.Visible Then
-                CType(open, frm_Login).PasswordTextBox.Text = LoginPassword
-                CType(open, frm_Login).OK.PerformClick()
-            ElseIf open.GetType.Name = "MessageBoxForm" AndAlso open.Visible Then
-                Shown.Add(String.Join(" ", open.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & GetMessageText(open))
-                open.DialogResult = MessageAnswer
+            ' A window is answered on its own thread: the program also opens message boxes from the
+            ' thread that loads the monitored list.
+            Dim window As Form = open
+            If TypeOf window Is frm_Login AndAlso window.Visible AndAlso Not answered.Contains(window) Then
+                answered.Add(window)
+                window.BeginInvoke(New MethodInvoker(Sub()
+                                                         CType(window, frm_Login).PasswordTextBox.Text = LoginPassword
+                                                         CType(window, frm_Login).OK.PerformClick()
+                                                     End Sub))
+            ElseIf window.GetType.Name = "MessageBoxForm" AndAlso window.Visible AndAlso Not answered.Contains(window) Then
+                answered.Add(window)
+                SyncLock Shown
+                    Shown.Add(GetMessageText(window))
+                End SyncLock
+                window.BeginInvoke(New MethodInvoker(Sub() window.DialogResult = MessageAnswer))
             End If
         Next
     End Sub
@@ -85,7 +97,15 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
-    ''' Opens the main window as Main does (culture, login, then the window's Load).
+    ''' Raises a control's Click, as a click with the mouse does.
+    ''' </summary>
+    Friend Sub Click(ByVal target As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(target, New Object() {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Opens the main window as Main does (culture, login, then the window's Load), on this account.
     ''' </summary>
     Friend Function OpenMain() As frm_Main
         curLanguage = CStr(curReg.ReadRegKey("CurrentLanguage", "en-CA"))
@@ -95,6 +115,7 @@ Friend Module TestSupport
         frmMain = New frm_Main
         frmMain.Show()
         Application.DoEvents()
+        frmMain.cbo_UserAccount.SelectedItem = Account
         Return frmMain
     End Function
 

@@ -279,7 +279,9 @@ Partial Public Class frm_Main
                 If TabControl1.SelectedIndex = 2 Then
                     If Not isListed(lst_AppList.Items(e.Index).Tag) Then
                         lst_Monitored.Items.Add(lst_AppList.Items.Item(e.Index).Clone)
-                        lst_AppList.Items(e.Index).Remove()
+                        ' Removed once this event is over: the list still checks the item after
+                        ' raising ItemCheck, and fails on an item it no longer holds.
+                        BeginInvoke(New MethodInvoker(AddressOf lst_AppList.Items(e.Index).Remove))
                         lst_AppList.Refresh()
                     Else
                         MessageBox.Show("'" & lst_AppList.Items(e.Index).Text & "'" & vbCrLf & msg_InList.Text, msg_InList.Tag, MessageBoxButtons.OK, MessageBoxIcon.Information)
