@@ -64,8 +64,9 @@ Partial Public Class frm_Main
 
     ''' <summary>
     ''' Order matters here: doClose(False) runs before RestartService, so the service restarts only
-    ''' after the close handling. Application.Exit then closes all forms, and ExitThread ends this
-    ''' thread's message loop.
+    ''' after the close handling. The window is closed first, so that its Dispose, which waits for
+    ''' finalizers, does not run inside Application.Exit while Exit holds the list of open forms;
+    ''' Application.Exit then closes the other forms, and ExitThread ends this thread's message loop.
     ''' </summary>
     Private Sub btn_Close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Close.Click
         'prompt for save if nesccesary
@@ -73,6 +74,7 @@ Partial Public Class frm_Main
 
         RestartService()
 
+        Close()
         Windows.Forms.Application.Exit()
         Windows.Forms.Application.ExitThread()
     End Sub
