@@ -89,6 +89,15 @@ Public Class ServiceTests
         Return CType(service.Masters()(Account), Game)
     End Function
 
+    ''' <summary>The running game saved as the client saves it, loaded and scanned once by the service.</summary>
+    Private Function Scanned(ByVal game As Process, ByVal name As String, ByVal allowedToday As Boolean) As TestService
+        WriteProgram(Account, name, game.StartInfo.FileName, allowedToday, 60)
+        Dim service As New TestService
+        service.OpenFromRegistry(ProductKey, False)
+        service.getProcesses()
+        Return service
+    End Function
+
     ''' <summary>A game and its master set up as OpenFromRegistry and getProcesses set them up.</summary>
     Private Function Attached(ByVal game As Process, ByVal name As String) As TestGame
         Dim played As New TestGame With {.Name = name, .FileName = game.StartInfo.FileName, .UserAccount = Account, .TimeNotice = 10, .MessageAlert = "$APPLICATION$ closes in $MINUTESLEFT$ minutes"}
@@ -156,10 +165,7 @@ Public Class ServiceTests
     <Fact>
     Public Sub ScanAttachesTheAccountsRunningGame()
         Dim game As Process = Start("gamea.exe")
-        WriteProgram(Account, "gamea", game.StartInfo.FileName, True, 60)
-        Dim service As New TestService
-        service.OpenFromRegistry(ProductKey, False)
-        service.getProcesses()
+        Dim service As TestService = Scanned(game, "gamea", True)
         Dim attached As Game = Master(service).Games.Cast(Of Game).Single
         Assert.Equal(game.Id, attached.ProcessID.Id)
         Assert.True(attached.isRunning)
@@ -173,10 +179,7 @@ Public Class ServiceTests
     <Fact>
     Public Sub ScanStopsAGameThatIsNotAllowedToday()
         Dim game As Process = Start("gameb.exe")
-        WriteProgram(Account, "gameb", game.StartInfo.FileName, False, 60)
-        Dim service As New TestService
-        service.OpenFromRegistry(ProductKey, False)
-        service.getProcesses()
+        Scanned(game, "gameb", False)
         Assert.True(game.WaitForExit(5000))
     End Sub
 
