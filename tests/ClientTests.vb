@@ -275,6 +275,7 @@ Public Class ClientTests
         File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "echo ""$@"" > '" & viewer & ".out'" & vbLf)
         Process.Start("chmod", "+x " & viewer).WaitForExit()
         Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", viewer)
+        Reg(ProductKey).WriteRegKey("CurrentLanguage", "de-DE")
         Dim main As frm_Main = OpenMain()
         Click(main.pic_Help)
         For wait As Integer = 1 To 50
@@ -282,7 +283,9 @@ Public Class ClientTests
             Threading.Thread.Sleep(100)
         Next
         Dim opened As String = File.ReadAllText(viewer & ".out").Trim.Replace("\", "/")
-        Assert.EndsWith("/en/valviRel GameTimeController.chm", opened)
+        Assert.EndsWith("/de/valviRel GameTimeController.chm", opened)
+        ' Under the test host StartupPath is the host's folder: the file is looked for beside the client.
+        Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(GetType(frm_Main).Assembly.Location), "de", "valviRel GameTimeController.chm")))
     End Sub
 
     <Fact>
