@@ -41,7 +41,8 @@ Namespace Global.System.ServiceProcess
         ''' </summary>
         Private Function RunningPid() As Integer
             Dim pid As Integer
-            If File.Exists(LockFile) AndAlso Integer.TryParse(File.ReadAllText(LockFile).Trim, pid) AndAlso Directory.Exists("/proc/" & pid) Then Return pid
+            Dim lock As String = LockFile
+            If File.Exists(lock) AndAlso Integer.TryParse(File.ReadAllText(lock).Trim, pid) AndAlso Directory.Exists("/proc/" & pid) Then Return pid
             Return 0
         End Function
 
