@@ -55,6 +55,9 @@ Public Class ClientTests
             main.RestartService()
             Assert.Equal({"pause", "continue"}, service.Signals())
         End Using
+        ' The service is gone: both Starts fail, and the close goes on.
+        Call New valviRel.Tools.Globals.Registry(Microsoft.Win32.Registry.LocalMachine, "SYSTEM", "CurrentControlSet", "Services").DeleteSubKeyTree("GameTime")
+        Assert.Null(Record.Exception(Sub() frmMain.RestartService()))
     End Sub
 
     <Fact>
@@ -175,10 +178,24 @@ Public Class ClientTests
     Public Sub UncheckingWithYesDeletesTheProgram()
         WriteProgram(Account, "game", Path.Combine(folder, "game.exe"), True, 60)
         Dim main As frm_Main = OpenMain()
+        SearchFolder(main)
         MessageAnswer = DialogResult.Yes
         main.lst_Monitored.Items(0).Checked = False
         Assert.DoesNotContain("game", Reg(ProductKey & "\" & Account & "\Applications").GetSubKeyList())
-        Assert.Contains("game", Names(main.lst_AppList))
+        Assert.Equal({"deep", "game", "game", "other"}, Names(main.lst_AppList))
+        ' Back in the found list after what was found there before, and unchecked like them.
+        Assert.DoesNotContain(main.lst_AppList.Items.Cast(Of ListViewItem), Function(item) item.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub RegionLeavesOutKeyColouredPixels()
+        Using picture As New Drawing.Bitmap(5, 1)
+            For Each x As Integer In {0, 1, 3}
+                picture.SetPixel(x, 0, Drawing.Color.Magenta)
+            Next
+            Dim region As Drawing.Region = getRegion(picture, Drawing.Color.Magenta)
+            Assert.Equal({False, False, True, False, True}, Enumerable.Range(0, 5).Select(Function(x) region.IsVisible(x, 0)).ToArray)
+        End Using
     End Sub
 
     <Fact>

@@ -372,8 +372,7 @@ Partial Public Class frm_Main
                         ' used to build the key path when loading.
                         deleteFromRegistry(lst_Monitored.Items(e.Index).Text)
 
-                        lst_AppList.Items.Add(lst_Monitored.Items.Item(e.Index).Clone)
-                        lst_AppList.Items(0).Checked = False
+                        lst_AppList.Items.Add(lst_Monitored.Items.Item(e.Index).Clone).Checked = False
                         If lst_Monitored.Items.Count > 0 Then
                             lst_Monitored.Items(0).Selected = True
                         End If

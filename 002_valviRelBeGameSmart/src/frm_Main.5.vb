@@ -35,7 +35,7 @@ Partial Public Class frm_Main
             Select Case _login.ShowDialog(Me)
 
                 Case System.Windows.Forms.DialogResult.Abort
-                    ' Exit Sub still runs the Finally block, so _login is cleared on every path
+                    ' Exit Sub still runs the Finally block, so _login is disposed on every path
                     ' out of this method.
                     GlobalVar.passPWD = False
                     Exit Sub
@@ -44,14 +44,12 @@ Partial Public Class frm_Main
                     GlobalVar.passPWD = True
 
                     '-- Must figure out others things now
-                    Dim newThread As New System.Threading.Thread(AddressOf getList2Monitor)
-                    ' getList2Monitor reads the registry on its own thread, so the form can be
-                    ' re-enabled without waiting for that walk to finish.
-                    newThread.Start()
+                    ' getList2Monitor fills the form's lists, so it runs on the form's own thread.
+                    getList2Monitor()
 
                     Me.Enabled = True
-                    ' StopService runs only after a successful login, once the loading thread has
-                    ' already been started.
+                    ' StopService runs only after a successful login, once the monitored list has
+                    ' been loaded.
                     StopService()
 
                 Case System.Windows.Forms.DialogResult.Cancel
@@ -65,6 +63,7 @@ Partial Public Class frm_Main
 
         Finally
 
+            _login.Dispose()
             _login = Nothing
 
         End Try
@@ -301,8 +300,8 @@ Partial Public Class frm_Main
         Try
 
             If Not keepExtension Then
-                ' Removing the Extension text turns "setup.exe" into "setup".
-                appName = fi.Name.Replace(fi.Extension, "")
+                ' Cutting the Extension off the end turns "setup.exe" into "setup".
+                appName = fi.Name.Substring(0, fi.Name.Length - fi.Extension.Length)
 
             Else
                 appName = fi.Name
@@ -416,7 +415,7 @@ Partial Public Class frm_Main
     ''' Rebuilds lst_Monitored from the registry for the chosen account. Each subkey under
     ''' Applications becomes a checked, coloured item whose text is the subkey name and whose Tag is
     ''' its FilePath value. MasterAdmin and paths already in the list are skipped. PromptLogin
-    ''' starts this on a thread, and it sets Loaded, which GetInfoFromRegistry needs before it will
+    ''' calls this after the login, and it sets Loaded, which GetInfoFromRegistry needs before it will
     ''' do anything.
     ''' </summary>
     Public Sub getList2Monitor()
@@ -452,6 +451,7 @@ Partial Public Class frm_Main
                 lst_Monitored.Clear()
                 For Each strKey As String In reg1.GetSubKeyList()
 
+                    Path = ""
                     reg2 = New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", "valviRel GameTimeController\" & UserAccount & "\Applications\" & strKey)
                     ' Only FilePath is taken here; the other values of a program key are read by
                     ' GetInfoFromRegistry.
@@ -649,6 +649,8 @@ Partial Public Class frm_Main
                                                              Minute(readTime), _
                                                              Second(readTime))
 
+                                Else
+                                    timeValue = Today
                                 End If
 
                                 If CDbl(strTime) = 0 Then
@@ -690,6 +692,8 @@ Partial Public Class frm_Main
                                                              Minute(readTime), _
                                                              Second(readTime))
 
+                                Else
+                                    timeValue = Today.AddHours(23).AddMinutes(59).AddSeconds(59)
                                 End If
 
                                 If CDbl(strTime) = 0 Then
@@ -754,8 +758,8 @@ Partial Public Class frm_Main
                         End Select
 
                         ' Both are reset after every value, so a From or To value that is not a
-                        ' date is applied as DateTime's default rather than the time read for an
-                        ' earlier day.
+                        ' date gets the default schedule's 00:00:00 or 23:59:59 rather than the
+                        ' time read for an earlier day.
                         readTime = Nothing
                         timeValue = Nothing
 

@@ -369,10 +369,14 @@ jumpout:
                 End Select
             End If
         Catch ex As Exception
-            ' When Continue or Start fails, Start is tried once more before logging; if this call
-            ' throws as well, that exception leaves the method and the first one is never logged.
-            SelectService.Start()
+            ' When Continue or Start fails, the error is logged and Start is tried once more; a
+            ' failure of that try is logged as well.
             Globals.Messages.LogMessage(ex, Me.GetType.ToString & ".RestartService")
+            Try
+                SelectService.Start()
+            Catch exStart As Exception
+                Globals.Messages.LogMessage(exStart, Me.GetType.ToString & ".RestartService")
+            End Try
         End Try
     End Sub
 

@@ -187,9 +187,8 @@ Module Module1
 
     ''' <summary>
     ''' Builds a window region that treats pixels of _color as background. In each row the first
-    ''' other pixel opens a one-pixel-high rectangle that always runs to the right edge, so a
-    ''' row covers from its first non-key pixel to its end: with width 5 and row K K X K X,
-    ''' rectangles from columns 2 and 4 give columns 2 to 4.
+    ''' other pixel opens a one-pixel-high rectangle that the next key pixel closes, or else the
+    ''' right edge: with width 5 and row K K X K X, the rectangles cover columns 2 and 4.
     ''' </summary>
     Function getRegion(ByVal _img As Bitmap, ByVal _color As Color) As Region
         Dim blnIsStart As Boolean = False
@@ -217,9 +216,9 @@ Module Module1
                             curRect.Y = j
                             curRect.Height = 1
                         End If
-                    Else
+                    ElseIf _img.GetPixel(i, j) = mainColor Then
                         blnIsStart = False
-                        curRect.Width = _img.Width - curRect.X
+                        curRect.Width = i - curRect.X
                         returnRgn.Union(curRect)
                     End If
                 Next i
