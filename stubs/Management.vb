@@ -16,6 +16,10 @@ Namespace Global.System.Management
             Me.queryString = queryString
         End Sub
 
+        ''' <summary>Holds no query handle to release.</summary>
+        Public Sub Dispose()
+        End Sub
+
         Public Function [Get]() As ManagementObjectCollection
             Dim words As String() = queryString.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
             Dim className As String = words(Array.FindIndex(words, Function(w) w.ToLower = "from") + 1).ToLower
@@ -73,12 +77,20 @@ Namespace Global.System.Management
 
     Public Class ManagementObjectCollection
         Inherits List(Of ManagementObject)
+
+        ''' <summary>Holds no enumerator to release.</summary>
+        Public Sub Dispose()
+        End Sub
     End Class
 
     Public Class ManagementObject
 
         Friend ReadOnly Properties As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         Friend OwnerUid As String
+
+        ''' <summary>Holds no WMI object to release.</summary>
+        Public Sub Dispose()
+        End Sub
 
         Default Public ReadOnly Property Item(ByVal propertyName As String) As Object
             Get

@@ -18,6 +18,10 @@ Namespace Global.System.ServiceProcess
             ServiceName = name
         End Sub
 
+        ''' <summary>Holds no service handle to release.</summary>
+        Public Sub Dispose()
+        End Sub
+
         Public Shared Function GetServices(ByVal machineName As String) As ServiceController()
             Using key As RegistryKey = Registry.LocalMachine.OpenSubKey(ServicesKey)
                 If key Is Nothing Then Return New ServiceController() {}

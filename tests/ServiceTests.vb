@@ -129,6 +129,8 @@ Public Class ServiceTests
     Public Sub OpenFromRegistryLoadsWhatTheClientSavesOneProgramUnlicensed()
         WriteProgram(Account, "gamea", "/games/gamea.exe", True, 60)
         WriteProgram(Account, "gameb", "/games/gameb.exe", True, 60)
+        ' An account with a program but no MasterAdmin entry is left out, and the others still load.
+        WriteProgram("nomaster", "gamea", "/games/gamea.exe", True, 60)
         Dim service As New TestService
         service.OpenFromRegistry(ProductKey, False)
         Dim loaded As Game = Assert.Single(Master(service).Games.Cast(Of Game))
@@ -141,6 +143,7 @@ Public Class ServiceTests
         End With
         Assert.Equal("$APPLICATION$ closes in $MINUTESLEFT$ minutes", loaded.MessageAlert)
         Assert.True(service.Timer1.Enabled)
+        Assert.Null(service.Masters()("nomaster"))
 
         service.OpenFromRegistry(ProductKey, True)
         Assert.Equal(2, Master(service).Games.Count)
@@ -174,6 +177,13 @@ Public Class ServiceTests
 
         Dim other As Process = Nothing
         Assert.False(service.isProcessEqualUser("no-such-account", "gamea.exe", other))
+
+        ' Ended with no other copy running: the next scan halts it, also without its Exited event.
+        attached.ProcessID = Process.GetProcessById(game.Id)
+        game.Kill()
+        game.WaitForExit()
+        service.getProcesses()
+        Assert.Null(attached.ProcessID)
     End Sub
 
     <Fact>

@@ -649,10 +649,12 @@ Public Class Game
         Catch ex As Exception
             valviRel.Tools.Globals.Messages.LogMessage(ex, Me.GetType.ToString & ".DrawTxt")
         Finally
-            ReleaseDC(IntPtr.Zero, desktopDC)
-            ' Holds the timer thread for two seconds before the Graphics object is disposed.
+            ' Holds the timer thread for two seconds before the Graphics object is disposed and the
+            ' device context released.
             System.Threading.Thread.Sleep(2000)
-            g.Dispose()
+            If Not IsNothing(g) Then g.Dispose()
+            ReleaseDC(IntPtr.Zero, desktopDC)
+            f.Dispose() : b.Dispose() : format.Dispose()
         End Try
 
 

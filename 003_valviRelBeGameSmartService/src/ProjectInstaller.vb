@@ -103,6 +103,7 @@ Imports valviRel.Tools.Globals.Messages
         Catch ex As Exception
             Call LogMessage(ex, Me.GetType.ToString & ".onAfterInstall", LogStyles.LogFile, "valviRel")
         Finally
+            If Not IsNothing(sc) Then sc.Dispose()
             sc = Nothing
         End Try
     End Sub
@@ -202,8 +203,11 @@ Imports valviRel.Tools.Globals.Messages
                         Call setDefaultSchedule("valviRel GameTimeController\" & mUser("Name").ToString() & "\Applications\MasterAdmin\Schedule\6")
                     End If
                 End If
+                mUser.Dispose()
             Next
 
+            mCol.Dispose()
+            mMoSearch.Dispose()
             mReg = Nothing
             mCol = Nothing
             mUser = Nothing
@@ -213,6 +217,10 @@ Imports valviRel.Tools.Globals.Messages
             ' An exception here ends the loop, so users after the failing one get no keys. Errors
             ' inside setDefaultSchedule are caught there and do not stop the loop.
             Call LogMessage(ex, Me.GetType.ToString & ".setUserList", LogStyles.LogFile, "valviRel")
+        Finally
+            If Not IsNothing(mUser) Then mUser.Dispose()
+            If Not IsNothing(mCol) Then mCol.Dispose()
+            If Not IsNothing(mMoSearch) Then mMoSearch.Dispose()
         End Try
     End Sub
 

@@ -231,7 +231,8 @@ Public Class Service1
                     For Each tmpgame In CType(tmpSearch.Value, Game).Games
 
                         tmpProcess = System.Diagnostics.Process.GetProcessesByName(tmpgame.ProcessName, Environment.MachineName)
-                        If tmpProcess.Length > 0 Then
+                        ' An attached game is checked even when no process of its name is left.
+                        If tmpProcess.Length > 0 OrElse Not IsNothing(tmpgame.ProcessID) Then
                             ' Nothing means no process is attached yet.
                             If IsNothing(tmpgame.ProcessID) Then
                                 ' ProcessID is a property passed ByRef, so VB copies the found
@@ -414,9 +415,9 @@ Public Class Service1
 
                 tmpvalue = UserApplications.GetEnumerator
                 While tmpvalue.MoveNext
-                    ' Every entry except the master is attached; if the master is Nothing, the
-                    ' Games call throws and the load ends.
-                    If tmpvalue.Key.ToLower <> "masteradmin" Then
+                    ' Every entry except the master is attached; a user with no master gets none,
+                    ' and getProcesses skips that user.
+                    If tmpvalue.Key.ToLower <> "masteradmin" AndAlso Not IsNothing(myMasterApp) Then
                         CType(tmpvalue.Value, Game).Parent = myMasterApp
                         myMasterApp.Games.Add(tmpvalue.Value)
 
@@ -542,6 +543,7 @@ Public Class Service1
                     End If
                 End If
 
+                proc.Dispose()
             Next
 
             Return False
@@ -549,6 +551,9 @@ Public Class Service1
             Messages.LogMessage(ex, Me.GetType.ToString & ".isProcessEqualUser", Messages.LogStyles.Error, "valviRel")
             Return False
         Finally
+            If Not IsNothing(proc) Then proc.Dispose()
+            If Not IsNothing(queryCol) Then queryCol.Dispose()
+            If Not IsNothing(query) Then query.Dispose()
             queryCol = Nothing
             query = Nothing
             proc = Nothing
