@@ -175,7 +175,7 @@ Public Module Messages
         Catch ex As Exception
             ShowLog(ex, "Global.Messages.WriteLogEvent")
         Finally
-            write2Log = Nothing : Permission = Nothing
+            write2Log.Dispose() : write2Log = Nothing : Permission = Nothing
         End Try
     End Sub
 
@@ -206,11 +206,12 @@ Public Module Messages
                 ' Exceptions are recorded with the Information entry type, the same as plain
                 ' messages.
                 write2Log.WriteEntry(ControlChars.NewLine & strMessage, EventLogEntryType.Information)
-                write2Log = Nothing : Permission = Nothing
+                write2Log.Dispose() : write2Log = Nothing : Permission = Nothing
             End If
         Catch ex As Exception
             ShowLog(ex, "Global.Messages.WriteLogEvent")
         Finally
+            If Not IsNothing(write2Log) Then write2Log.Dispose()
             write2Log = Nothing : Permission = Nothing : strMessage = Nothing
         End Try
     End Sub
@@ -235,7 +236,7 @@ Public Module Messages
             ' the caller, which for WriteLogEvent ends in its message box.
             LogErrorToLogFolder(ex, "Global.Messages.CreateViewEventLog")
         Finally
-            create2Log = Nothing : Permission = Nothing
+            create2Log.Dispose() : create2Log = Nothing : Permission = Nothing
         End Try
     End Sub
 
