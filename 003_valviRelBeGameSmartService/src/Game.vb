@@ -178,7 +178,7 @@ Public Class Game
             Dim tmpStr As String
             Try
                 tmpFile = New IO.FileInfo(FileName)
-                tmpStr = tmpFile.Name.Replace(tmpFile.Extension, "")
+                tmpStr = tmpFile.Name.Substring(0, tmpFile.Name.Length - tmpFile.Extension.Length)
                 Return tmpStr
             Catch ex As Exception
                 Return String.Empty
