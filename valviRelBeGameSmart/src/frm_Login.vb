@@ -1,6 +1,4 @@
-Imports valviRel.Tools.Encryption
 Imports valviRel.Tools.AppVal
-Imports valviRel.Log
 
 
 ''' <summary>

@@ -4,7 +4,6 @@ Imports System.Management
 
 Imports System.Reflection.Assembly
 Imports valviRel
-Imports valviRel.Registry
 Imports System.ServiceProcess.ServiceController
 Imports Microsoft.Win32
 Imports Microsoft.Win32.Registry

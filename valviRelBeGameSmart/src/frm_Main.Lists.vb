@@ -7,10 +7,7 @@ Imports System.Security
 Imports System.Security.Permissions
 Imports System.Threading
 
-Imports valviRel.Tools.Common.Common
-Imports valviRel.Tools.Common.Security
 Imports valviRel.Tools.Globals
-Imports valviRel.Tools.Network
 
 Partial Public Class frm_Main
 

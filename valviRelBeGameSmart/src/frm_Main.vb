@@ -1,9 +1,6 @@
 Imports System.Management
 Imports Microsoft.Win32
 
-Imports valviRel.BeGameSmart.Configurator
-Imports valviRel.Apps
-Imports valviRel.Registry
 Imports System.Threading
 
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>

@@ -1,11 +1,7 @@
 Imports System.Threading
 Imports System.Globalization
 
-Imports valviRel.Tools.Globals.inTWindows
-Imports valviRel.Tools.Globals.Register
-Imports valviRel.Tools.Globals.File
 Imports valviRel.Tools.Globals.Messages
-Imports valviRel.Tools.Globals.Record
 Imports valviRel.Tools.Globals.Registry
 Imports valviRel.Tools.Globals
 Imports valviRel.Tools
