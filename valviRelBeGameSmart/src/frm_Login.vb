@@ -21,7 +21,7 @@ Public Class frm_Login
             Me.Hide()
         Catch ex As Exception
             ' Errors are only logged, and DialogResult stays unset, so the dialog stays open.
-            valviRel.Tools.Globals.Messages.LogMessage(ex, Me.GetType.ToString & ".btn_Login_Click", valviRel.Tools.Globals.Messages.LogStyles.Normal, "valviRel")
+            valviRel.Tools.Globals.Messages.LogMessage(ex, Me.GetType.ToString & ".OK_Click", valviRel.Tools.Globals.Messages.LogStyles.Normal, "valviRel")
         Finally
 
         End Try

@@ -75,7 +75,6 @@ Partial Public Class frm_Main
     ''' one-off count banner.
     ''' </summary>
     Private Sub btn_Search_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Search.Click
-        Dim dr As IO.DirectoryInfo
         Dim di As IO.DirectoryInfo
         Dim drivePath As String = ""
 
@@ -116,17 +115,11 @@ Partial Public Class frm_Main
             ' "<Check> / <Total>" with 2 checked items out of 57 becomes "2 / 57". Making the
             ' label visible starts the auto-hide timer.
             If lst_AppList.Items.Count > 0 Then
-                Dim s As String
-                Dim i, e0 As Integer
-                s = lst_AppList.Tag
-                i = lst_AppList.CheckedItems.Count
-                e0 = lst_AppList.Items.Count
-                s = s.Replace("<Check>", i)
-                s = s.Replace("<Total>", e0)
+                Dim s As String = lst_AppList.Tag
+                s = s.Replace("<Check>", lst_AppList.CheckedItems.Count)
+                s = s.Replace("<Total>", lst_AppList.Items.Count)
                 lbl_ErrorMessage.Text = s
                 lbl_ErrorMessage.Visible = True
-                i = Nothing
-                e0 = Nothing
                 s = Nothing
             End If
         Catch ex As Exception
@@ -138,7 +131,6 @@ Partial Public Class frm_Main
             ProgressBar1.Visible = False
             ProgressBar1.Value = 0
             btn_Search.Enabled = True
-            dr = Nothing
             di = Nothing
             drivePath = Nothing
         End Try
@@ -190,7 +182,7 @@ Partial Public Class frm_Main
 
 
         Catch ex As Exception
-            LogMessage(ex, Me.GetType.ToString & ".lst_AppList_MouseMove", Messages.LogStyles.Error, "valviRel")
+            LogMessage(ex, Me.GetType.ToString & ".lst_List_MouseMove", Messages.LogStyles.Error, "valviRel")
         Finally
             list = Nothing
         End Try
@@ -241,7 +233,7 @@ Partial Public Class frm_Main
     ''' handler sets it back to True. The Loaded guard skips the work while the form is still
     ''' starting up.
     ''' </summary>
-    Private Sub lsw_AppList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lst_AppList.SelectedIndexChanged
+    Private Sub lst_AppList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lst_AppList.SelectedIndexChanged
         InfoLoaded = False
         If Not Loaded Then Exit Sub
 
@@ -260,7 +252,7 @@ Partial Public Class frm_Main
             isProcessRunning(getAppName(lst_AppList.SelectedItems(0).Tag.ToString, False))
             grb_AppSchedule.Visible = False
         Catch ex As Exception
-            LogMessage(ex, Me.GetType.ToString & ".lsw_AppList_SelectedIndexChanged", Messages.LogStyles.Error, "valviRel")
+            LogMessage(ex, Me.GetType.ToString & ".lst_AppList_SelectedIndexChanged", Messages.LogStyles.Error, "valviRel")
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -268,7 +260,7 @@ Partial Public Class frm_Main
 
 
     ''' <summary>
-    ''' Checking a scanned item moves it to the monitored list, but only while the tab at index 2 is
+    ''' Checking a scanned item moves it to the monitored list, but only while the System tab is
     ''' selected. A clone goes into lst_Monitored and the original is removed. isListed on the
     ''' item's path blocks duplicates and shows msg_InList instead. Unchecking does nothing here.
     ''' </summary>
@@ -276,7 +268,7 @@ Partial Public Class frm_Main
         InfoLoaded = False
         Try
             If e.NewValue = CheckState.Checked Then
-                If TabControl1.SelectedIndex = 2 Then
+                If TabControl1.SelectedTab Is tab_System Then
                     If Not isListed(lst_AppList.Items(e.Index).Tag) Then
                         lst_Monitored.Items.Add(lst_AppList.Items.Item(e.Index).Clone)
                         ' Removed once this event is over: the list still checks the item after
@@ -499,7 +491,7 @@ Partial Public Class frm_Main
             If TabControl1.SelectedTab Is tab_System Then
                 If lst_AppList.Items.Count > 0 Then
                     ' The same toggle for the scanned list: it re-raises
-                    ' lsw_AppList_SelectedIndexChanged for the first item.
+                    ' lst_AppList_SelectedIndexChanged for the first item.
                     lst_AppList.Items(0).Selected = False
                     lst_AppList.Items(0).Selected = True
                     lst_AppList.Items(0).Focused = True
@@ -558,7 +550,7 @@ Partial Public Class frm_Main
     ''' earlier than its "From" picker, "To" is moved to From + 60 min. For example, From 18:00 with
     ''' To set to 17:00 becomes 19:00.
     ''' </summary>
-    Private Sub dtp_SundayFrom_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_TuesdayAllowed.CheckedChanged, nup_TuesdayFor.ValueChanged, dtp_TuesdayTo.ValueChanged, dtp_TuesdayFrom.ValueChanged, chk_MondayAllowed.CheckedChanged, nup_MondayFor.ValueChanged, dtp_MondayTo.ValueChanged, dtp_MondayFrom.ValueChanged, chk_SundayAllowed.CheckedChanged, nup_SundayFor.ValueChanged, dtp_SundayTo.ValueChanged, dtp_SundayFrom.ValueChanged, chk_SaturdayAllowed.CheckedChanged, nup_SaturdayFor.ValueChanged, dtp_SaturdayTo.ValueChanged, txt_AppName.TextChanged, nup_NotifyBefore.ValueChanged, txt_AppMess.TextChanged, nup_AppCheck.ValueChanged, dtp_SaturdayFrom.ValueChanged, chk_FridayAllowed.CheckedChanged, nup_FridayFor.ValueChanged, dtp_FridayTo.ValueChanged, dtp_FridayFrom.ValueChanged, chk_ThursdayAllowed.CheckedChanged, nup_ThursdayFor.ValueChanged, dtp_ThursdayTo.ValueChanged, dtp_ThursdayFrom.ValueChanged, chk_WednesdayAllowed.CheckedChanged, nup_WednesdayFor.ValueChanged, dtp_WednesdayTo.ValueChanged, dtp_WednesdayFrom.ValueChanged
+    Private Sub AppSettings_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_TuesdayAllowed.CheckedChanged, nup_TuesdayFor.ValueChanged, dtp_TuesdayTo.ValueChanged, dtp_TuesdayFrom.ValueChanged, chk_MondayAllowed.CheckedChanged, nup_MondayFor.ValueChanged, dtp_MondayTo.ValueChanged, dtp_MondayFrom.ValueChanged, chk_SundayAllowed.CheckedChanged, nup_SundayFor.ValueChanged, dtp_SundayTo.ValueChanged, dtp_SundayFrom.ValueChanged, chk_SaturdayAllowed.CheckedChanged, nup_SaturdayFor.ValueChanged, dtp_SaturdayTo.ValueChanged, txt_AppName.TextChanged, nup_NotifyBefore.ValueChanged, txt_AppMess.TextChanged, nup_AppCheck.ValueChanged, dtp_SaturdayFrom.ValueChanged, chk_FridayAllowed.CheckedChanged, nup_FridayFor.ValueChanged, dtp_FridayTo.ValueChanged, dtp_FridayFrom.ValueChanged, chk_ThursdayAllowed.CheckedChanged, nup_ThursdayFor.ValueChanged, dtp_ThursdayTo.ValueChanged, dtp_ThursdayFrom.ValueChanged, chk_WednesdayAllowed.CheckedChanged, nup_WednesdayFor.ValueChanged, dtp_WednesdayTo.ValueChanged, dtp_WednesdayFrom.ValueChanged
         If Not InfoLoaded Then Exit Sub
         With sender
             If .GetType Is GetType(DateTimePicker) Then
@@ -603,13 +595,13 @@ Partial Public Class frm_Main
     ''' conflict. Only the first item with a matching name is checked, because of Exit For.
     ''' </summary>
     Public Function NameExist() As Boolean
-        Dim Swap As Boolean = False
+        Dim nameTaken As Boolean = False
         Try
             For Each t As ListViewItem In lst_Monitored.Items
-                Swap = (t.Text.ToLower = txt_AppName.Text.ToLower)
-                If Swap Then
+                nameTaken = (t.Text.ToLower = txt_AppName.Text.ToLower)
+                If nameTaken Then
                     If (t.Tag.ToString.ToLower = txt_AppPath.Text.ToLower) Then
-                        Swap = False
+                        nameTaken = False
                     Else
                         ' On a conflict the user is warned and the monitored list is locked. The
                         ' name box turns black on lime and takes focus, so the name must be
@@ -628,18 +620,18 @@ Partial Public Class frm_Main
             Next
             ' With no conflict, the name box gets its normal colors back and the monitored list is
             ' unlocked again.
-            If Not Swap Then
+            If Not nameTaken Then
                 txt_AppName.BackColor = lbl_AppName.BackColor
                 txt_AppName.ForeColor = Color.White
                 lst_Monitored.Enabled = True
             End If
-            ' The return value is fixed here, so setting Swap = False in Finally does not change
+            ' The return value is fixed here, so setting nameTaken = False in Finally does not change
             ' it. If an exception is caught, the function ends without a Return and gives False.
-            Return Swap
+            Return nameTaken
         Catch ex As Exception
             LogMessage(ex, Me.GetType.ToString & ".NameExist", Messages.LogStyles.Error, "valviRel")
         Finally
-            Swap = False
+            nameTaken = False
         End Try
     End Function
 

@@ -45,9 +45,9 @@ Partial Public Class frm_Main
                     getList2Monitor()
 
                     Me.Enabled = True
-                    ' StopService runs only after a successful login, once the monitored list has
+                    ' PauseService runs only after a successful login, once the monitored list has
                     ' been loaded.
-                    StopService()
+                    PauseService()
 
                 Case System.Windows.Forms.DialogResult.Cancel
                 Case Else
@@ -424,8 +424,8 @@ Partial Public Class frm_Main
         End If
 
         Dim li As ListViewItem
-        Dim reg1 As Registry
-        Dim reg2 As Registry
+        Dim regApps As Registry
+        Dim regApp As Registry
         Dim UserAccount As String = String.Empty
         Dim Path As String = ""
 
@@ -443,21 +443,21 @@ Partial Public Class frm_Main
                 ' MasterAdmin, so at most one program is listed, and Finally shows pic_License.
                 MasterQuestion = Module1.isValidLicense()
 
-                reg1 = New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", "valviRel GameTimeController\" & UserAccount & "\Applications")
+                regApps = New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", "valviRel GameTimeController\" & UserAccount & "\Applications")
                 ' ListView.Clear removes the columns as well as the items.
                 lst_Monitored.Clear()
-                For Each strKey As String In reg1.GetSubKeyList()
+                For Each strKey As String In regApps.GetSubKeyList()
 
                     Path = ""
-                    reg2 = New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", "valviRel GameTimeController\" & UserAccount & "\Applications\" & strKey)
+                    regApp = New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", "valviRel GameTimeController\" & UserAccount & "\Applications\" & strKey)
                     ' Only FilePath is taken here; the other values of a program key are read by
                     ' GetInfoFromRegistry.
-                    For Each strVal As String In reg2.GetSubKeyValueList()
+                    For Each strVal As String In regApp.GetSubKeyValueList()
 
                         Select Case strVal
 
                             Case "FilePath"
-                                Path = reg2.ReadRegKey(strVal)
+                                Path = regApp.ReadRegKey(strVal)
 
                         End Select
 
@@ -515,8 +515,8 @@ Partial Public Class frm_Main
 
             li = Nothing
             Path = Nothing
-            reg1 = Nothing
-            reg2 = Nothing
+            regApps = Nothing
+            regApp = Nothing
             Loaded = True
             MasterQuestion = False
 
@@ -535,14 +535,14 @@ Partial Public Class frm_Main
             Exit Sub
         End If
 
-        Dim reg0 As Registry
-        Dim reg1 As Registry
-        Dim reg2 As Registry
+        Dim regApp As Registry
+        Dim regSchedule As Registry
+        Dim regDay As Registry
 
         Dim strKey As String
-        Dim strTime As String
+        Dim strDayNumber As String
         Dim strValue As String
-        Dim strDay As String
+        Dim strDayValue As String
 
         Dim readTime As Date
         Dim timeValue As DateTime
@@ -553,31 +553,31 @@ Partial Public Class frm_Main
             ' Msg value does not keep the previous program's message.
             Me.txt_AppMess.Text = Me.txt_AppMess.Tag.ToString
 
-            reg0 = New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", RegistryPath)
+            regApp = New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", RegistryPath)
 
             '-- Detection Configs
-            For Each strValue In reg0.GetSubKeyValueList()
+            For Each strValue In regApp.GetSubKeyValueList()
                 Select Case strValue
                     Case "FileName"
                         ' The default is built from whatever txt_AppPath holds when this value is
                         ' reached, so it depends on whether FilePath came earlier in the value
                         ' list.
-                        Me.txt_AppFileName.Text = reg0.ReadRegKey(strValue, getAppName(Me.txt_AppPath.Text, True))
+                        Me.txt_AppFileName.Text = regApp.ReadRegKey(strValue, getAppName(Me.txt_AppPath.Text, True))
 
                     Case "FilePath"
-                        Me.txt_AppPath.Text = reg0.ReadRegKey(strValue, Me.txt_AppPath.Text)
+                        Me.txt_AppPath.Text = regApp.ReadRegKey(strValue, Me.txt_AppPath.Text)
 
                     Case "Msg"
-                        Me.txt_AppMess.Text = reg0.ReadRegKey(strValue, Me.txt_AppMess.Text)
+                        Me.txt_AppMess.Text = regApp.ReadRegKey(strValue, Me.txt_AppMess.Text)
 
                     Case "TimeNotice"
                         ' TimeNotice falls back to 5 and RunEvery to 1. A NumericUpDown throws
                         ' when given a value outside its Minimum to Maximum range, and the outer
                         ' catch then ends the whole load.
-                        Me.nup_NotifyBefore.Value = CInt(reg0.ReadRegKey(strValue, 5))
+                        Me.nup_NotifyBefore.Value = CInt(regApp.ReadRegKey(strValue, 5))
 
                     Case "RunEvery"
-                        Me.nup_AppCheck.Value = reg0.ReadRegKey(strValue, 1)
+                        Me.nup_AppCheck.Value = regApp.ReadRegKey(strValue, 1)
 
                 End Select
             Next strValue
@@ -585,60 +585,60 @@ Partial Public Class frm_Main
             ' Below each subkey of RegistryPath sits one subkey per day, named 0 to 6 for Sunday
             ' to Saturday, holding the values Allowed, From, To and TimeLimit. Example: a day key
             ' named 3 whose Allowed value is True checks chk_WednesdayAllowed.
-            For Each strKey In reg0.GetSubKeyList()
+            For Each strKey In regApp.GetSubKeyList()
 
-                reg1 = New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", RegistryPath & "\" & strKey)
-                For Each strTime In reg1.GetSubKeyList()
+                regSchedule = New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", RegistryPath & "\" & strKey)
+                For Each strDayNumber In regSchedule.GetSubKeyList()
 
-                    reg2 = New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", RegistryPath & "\" & strKey & "\" & strTime)
-                    For Each strDay In reg2.GetSubKeyValueList()
+                    regDay = New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", RegistryPath & "\" & strKey & "\" & strDayNumber)
+                    For Each strDayValue In regDay.GetSubKeyValueList()
 
-                        Select Case strDay
+                        Select Case strDayValue
 
                             Case "Allowed"
                                 ' CDbl throws for a day key name that is not numeric, and the
                                 ' outer catch then drops the rest of the load. A number outside 0
                                 ' to 6 matches no control and is ignored.
-                                If CDbl(strTime) = 0 Then
-                                    Me.chk_SundayAllowed.Checked = reg2.ReadRegKey(strDay, False)
+                                If CDbl(strDayNumber) = 0 Then
+                                    Me.chk_SundayAllowed.Checked = regDay.ReadRegKey(strDayValue, False)
 
                                 End If
 
-                                If CDbl(strTime) = 1 Then
-                                    Me.chk_MondayAllowed.Checked = reg2.ReadRegKey(strDay, False)
+                                If CDbl(strDayNumber) = 1 Then
+                                    Me.chk_MondayAllowed.Checked = regDay.ReadRegKey(strDayValue, False)
 
                                 End If
 
-                                If CDbl(strTime) = 2 Then
-                                    Me.chk_TuesdayAllowed.Checked = reg2.ReadRegKey(strDay, False)
+                                If CDbl(strDayNumber) = 2 Then
+                                    Me.chk_TuesdayAllowed.Checked = regDay.ReadRegKey(strDayValue, False)
 
                                 End If
 
-                                If CDbl(strTime) = 3 Then
-                                    Me.chk_WednesdayAllowed.Checked = reg2.ReadRegKey(strDay, False)
+                                If CDbl(strDayNumber) = 3 Then
+                                    Me.chk_WednesdayAllowed.Checked = regDay.ReadRegKey(strDayValue, False)
 
                                 End If
 
-                                If CDbl(strTime) = 4 Then
-                                    Me.chk_ThursdayAllowed.Checked = reg2.ReadRegKey(strDay, False)
+                                If CDbl(strDayNumber) = 4 Then
+                                    Me.chk_ThursdayAllowed.Checked = regDay.ReadRegKey(strDayValue, False)
 
                                 End If
 
-                                If CDbl(strTime) = 5 Then
-                                    Me.chk_FridayAllowed.Checked = reg2.ReadRegKey(strDay, False)
+                                If CDbl(strDayNumber) = 5 Then
+                                    Me.chk_FridayAllowed.Checked = regDay.ReadRegKey(strDayValue, False)
                                 End If
 
-                                If CDbl(strTime) = 6 Then
-                                    Me.chk_SaturdayAllowed.Checked = reg2.ReadRegKey(strDay, False)
+                                If CDbl(strDayNumber) = 6 Then
+                                    Me.chk_SaturdayAllowed.Checked = regDay.ReadRegKey(strDayValue, False)
 
                                 End If
 
                             Case "From"
-                                If IsDate(reg2.ReadRegKey(strDay)) Then
+                                If IsDate(regDay.ReadRegKey(strDayValue)) Then
 
                                     ' Only the time of day is kept: a stored 21:15:00 becomes
                                     ' today's date at 21:15:00, whatever date was saved with it.
-                                    readTime = CDate(reg2.ReadRegKey(strDay))
+                                    readTime = CDate(regDay.ReadRegKey(strDayValue))
                                     timeValue = New DateTime(Year(Now), _
                                                              Month(Now), _
                                                              Microsoft.VisualBasic.Day(Now), _
@@ -650,38 +650,38 @@ Partial Public Class frm_Main
                                     timeValue = Today
                                 End If
 
-                                If CDbl(strTime) = 0 Then
+                                If CDbl(strDayNumber) = 0 Then
                                     Me.dtp_SundayFrom.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 1 Then
+                                If CDbl(strDayNumber) = 1 Then
                                     Me.dtp_MondayFrom.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 2 Then
+                                If CDbl(strDayNumber) = 2 Then
                                     Me.dtp_TuesdayFrom.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 3 Then
+                                If CDbl(strDayNumber) = 3 Then
                                     Me.dtp_WednesdayFrom.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 4 Then
+                                If CDbl(strDayNumber) = 4 Then
                                     Me.dtp_ThursdayFrom.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 5 Then
+                                If CDbl(strDayNumber) = 5 Then
                                     Me.dtp_FridayFrom.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 6 Then
+                                If CDbl(strDayNumber) = 6 Then
                                     Me.dtp_SaturdayFrom.Value = timeValue
                                 End If
 
                             Case "To"
-                                If IsDate(reg2.ReadRegKey(strDay)) Then
+                                If IsDate(regDay.ReadRegKey(strDayValue)) Then
 
-                                    readTime = CDate(reg2.ReadRegKey(strDay))
+                                    readTime = CDate(regDay.ReadRegKey(strDayValue))
                                     timeValue = New DateTime(Year(Now), _
                                                              Month(Now), _
                                                              Microsoft.VisualBasic.Day(Now), _
@@ -693,63 +693,63 @@ Partial Public Class frm_Main
                                     timeValue = Today.AddHours(23).AddMinutes(59).AddSeconds(59)
                                 End If
 
-                                If CDbl(strTime) = 0 Then
+                                If CDbl(strDayNumber) = 0 Then
                                     Me.dtp_SundayTo.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 1 Then
+                                If CDbl(strDayNumber) = 1 Then
                                     Me.dtp_MondayTo.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 2 Then
+                                If CDbl(strDayNumber) = 2 Then
                                     Me.dtp_TuesdayTo.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 3 Then
+                                If CDbl(strDayNumber) = 3 Then
                                     Me.dtp_WednesdayTo.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 4 Then
+                                If CDbl(strDayNumber) = 4 Then
                                     Me.dtp_ThursdayTo.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 5 Then
+                                If CDbl(strDayNumber) = 5 Then
                                     Me.dtp_FridayTo.Value = timeValue
                                 End If
 
-                                If CDbl(strTime) = 6 Then
+                                If CDbl(strDayNumber) = 6 Then
                                     Me.dtp_SaturdayTo.Value = timeValue
                                 End If
 
                             Case "TimeLimit"
-                                If CDbl(strTime) = 0 Then
+                                If CDbl(strDayNumber) = 0 Then
                                     ' The same day number picks the minutes control, and 60 is
                                     ' passed as the default minutes when reading TimeLimit.
-                                    Me.nup_SundayFor.Value = CInt(reg2.ReadRegKey(strDay, 60))
+                                    Me.nup_SundayFor.Value = CInt(regDay.ReadRegKey(strDayValue, 60))
                                 End If
 
-                                If CDbl(strTime) = 1 Then
-                                    Me.nup_MondayFor.Value = CInt(reg2.ReadRegKey(strDay, 60))
+                                If CDbl(strDayNumber) = 1 Then
+                                    Me.nup_MondayFor.Value = CInt(regDay.ReadRegKey(strDayValue, 60))
                                 End If
 
-                                If CDbl(strTime) = 2 Then
-                                    Me.nup_TuesdayFor.Value = CInt(reg2.ReadRegKey(strDay, 60))
+                                If CDbl(strDayNumber) = 2 Then
+                                    Me.nup_TuesdayFor.Value = CInt(regDay.ReadRegKey(strDayValue, 60))
                                 End If
 
-                                If CDbl(strTime) = 3 Then
-                                    Me.nup_WednesdayFor.Value = CInt(reg2.ReadRegKey(strDay, 60))
+                                If CDbl(strDayNumber) = 3 Then
+                                    Me.nup_WednesdayFor.Value = CInt(regDay.ReadRegKey(strDayValue, 60))
                                 End If
 
-                                If CDbl(strTime) = 4 Then
-                                    Me.nup_ThursdayFor.Value = CInt(reg2.ReadRegKey(strDay, 60))
+                                If CDbl(strDayNumber) = 4 Then
+                                    Me.nup_ThursdayFor.Value = CInt(regDay.ReadRegKey(strDayValue, 60))
                                 End If
 
-                                If CDbl(strTime) = 5 Then
-                                    Me.nup_FridayFor.Value = CInt(reg2.ReadRegKey(strDay, 60))
+                                If CDbl(strDayNumber) = 5 Then
+                                    Me.nup_FridayFor.Value = CInt(regDay.ReadRegKey(strDayValue, 60))
                                 End If
 
-                                If CDbl(strTime) = 6 Then
-                                    Me.nup_SaturdayFor.Value = CInt(reg2.ReadRegKey(strDay, 60))
+                                If CDbl(strDayNumber) = 6 Then
+                                    Me.nup_SaturdayFor.Value = CInt(regDay.ReadRegKey(strDayValue, 60))
                                 End If
 
                         End Select
@@ -760,9 +760,9 @@ Partial Public Class frm_Main
                         readTime = Nothing
                         timeValue = Nothing
 
-                    Next strDay
+                    Next strDayValue
 
-                Next strTime
+                Next strDayNumber
 
             Next strKey
 
@@ -775,9 +775,9 @@ Partial Public Class frm_Main
 
         Finally
 
-            reg0 = Nothing
-            reg1 = Nothing
-            reg2 = Nothing
+            regApp = Nothing
+            regSchedule = Nothing
+            regDay = Nothing
 
         End Try
 

@@ -49,7 +49,7 @@ Partial Public Class frm_Main
         ' account, creating or renaming its key as needed; returning here, before the Try, skips
         ' the Finally, so the flags and panel keep their state.
         If cbo_UserAccount.Text = String.Empty Then Exit Sub
-        Dim userList As String = ""
+        Dim applicationsPath As String = ""
         Dim ObjRegistry As valviRel.Tools.Globals.Registry
         Dim UserAccount As String = String.Empty
         Dim newAppName As String = ""
@@ -63,10 +63,10 @@ Partial Public Class frm_Main
             If Not IsNothing(cbo_UserAccount.Text) Then
                 If cbo_UserAccount.Text = String.Empty Then Exit Sub
                 UserAccount = cbo_UserAccount.Text
-                userList = "valviRel GameTimeController" & "\" & UserAccount & "\Applications"
+                applicationsPath = "valviRel GameTimeController" & "\" & UserAccount & "\Applications"
                 If Not Loaded Then Exit Sub
                 If UserAccount = "" Then Exit Sub
-                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", userList)
+                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", applicationsPath)
                 ' The MasterAdmin path marks the per-user entry made by setNewUser; it always
                 ' keeps that key name whatever txt_AppName holds, and no list item is renamed.
                 If txt_AppPath.Text.ToLower = "MasterAdmin".ToLower Then
@@ -89,7 +89,7 @@ Partial Public Class frm_Main
                 ' overwrites values in place.
                 For Each subkey As String In ObjRegistry.GetSubKeyList
                     If subkey.ToLower = newAppName.ToLower Then
-                        ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", userList & "\" & subkey)
+                        ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", applicationsPath & "\" & subkey)
                         GoTo jumpout
                     End If
                 Next
@@ -112,7 +112,7 @@ Partial Public Class frm_Main
                 ObjRegistry.CreateSubKey(newAppName & "\Schedule\6") 'Saturday
                 ' Reopens at the new program key so the value writes below land in it instead of
                 ' in Applications.
-                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", userList & "\" & newAppName)
+                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", applicationsPath & "\" & newAppName)
 jumpout:
                 ' Both branches meet here with ObjRegistry pointing at the program's own key.
                 ObjRegistry.WriteRegKey("FileName", txt_AppFileName.Text)
@@ -123,7 +123,7 @@ jumpout:
 
                 ' Each day gets a fresh Registry object for its Schedule subkey and the same four
                 ' values, so a new per-day field must be added to all seven blocks.
-                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", userList & "\" & newAppName & "\Schedule\0") 'Sunday
+                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", applicationsPath & "\" & newAppName & "\Schedule\0") 'Sunday
                 ObjRegistry.WriteRegKey("Allowed", chk_SundayAllowed.Checked)
                 ' From and To are written as the pickers' full DateTime values, date part
                 ' included.
@@ -131,37 +131,37 @@ jumpout:
                 ObjRegistry.WriteRegKey("To", dtp_SundayTo.Value)
                 ObjRegistry.WriteRegKey("TimeLimit", nup_SundayFor.Value)
 
-                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", userList & "\" & newAppName & "\Schedule\1") 'Monday
+                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", applicationsPath & "\" & newAppName & "\Schedule\1") 'Monday
                 ObjRegistry.WriteRegKey("Allowed", chk_MondayAllowed.Checked)
                 ObjRegistry.WriteRegKey("From", dtp_MondayFrom.Value)
                 ObjRegistry.WriteRegKey("To", dtp_MondayTo.Value)
                 ObjRegistry.WriteRegKey("TimeLimit", nup_MondayFor.Value)
 
-                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", userList & "\" & newAppName & "\Schedule\2") 'Tuesday
+                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", applicationsPath & "\" & newAppName & "\Schedule\2") 'Tuesday
                 ObjRegistry.WriteRegKey("Allowed", chk_TuesdayAllowed.Checked)
                 ObjRegistry.WriteRegKey("From", dtp_TuesdayFrom.Value)
                 ObjRegistry.WriteRegKey("To", dtp_TuesdayTo.Value)
                 ObjRegistry.WriteRegKey("TimeLimit", nup_TuesdayFor.Value)
 
-                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", userList & "\" & newAppName & "\Schedule\3") 'Wednesday
+                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", applicationsPath & "\" & newAppName & "\Schedule\3") 'Wednesday
                 ObjRegistry.WriteRegKey("Allowed", chk_WednesdayAllowed.Checked)
                 ObjRegistry.WriteRegKey("From", dtp_WednesdayFrom.Value)
                 ObjRegistry.WriteRegKey("To", dtp_WednesdayTo.Value)
                 ObjRegistry.WriteRegKey("TimeLimit", nup_WednesdayFor.Value)
 
-                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", userList & "\" & newAppName & "\Schedule\4") 'Thursday
+                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", applicationsPath & "\" & newAppName & "\Schedule\4") 'Thursday
                 ObjRegistry.WriteRegKey("Allowed", chk_ThursdayAllowed.Checked)
                 ObjRegistry.WriteRegKey("From", dtp_ThursdayFrom.Value)
                 ObjRegistry.WriteRegKey("To", dtp_ThursdayTo.Value)
                 ObjRegistry.WriteRegKey("TimeLimit", nup_ThursdayFor.Value)
 
-                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", userList & "\" & newAppName & "\Schedule\5") 'Friday
+                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", applicationsPath & "\" & newAppName & "\Schedule\5") 'Friday
                 ObjRegistry.WriteRegKey("Allowed", chk_FridayAllowed.Checked)
                 ObjRegistry.WriteRegKey("From", dtp_FridayFrom.Value)
                 ObjRegistry.WriteRegKey("To", dtp_FridayTo.Value)
                 ObjRegistry.WriteRegKey("TimeLimit", nup_FridayFor.Value)
 
-                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", userList & "\" & newAppName & "\Schedule\6") 'Saturday
+                ObjRegistry = New valviRel.Tools.Globals.Registry(Registry.LocalMachine, "Software", "ValtaRen", applicationsPath & "\" & newAppName & "\Schedule\6") 'Saturday
                 ObjRegistry.WriteRegKey("Allowed", chk_SaturdayAllowed.Checked)
                 ObjRegistry.WriteRegKey("From", dtp_SaturdayFrom.Value)
                 ObjRegistry.WriteRegKey("To", dtp_SaturdayTo.Value)
@@ -236,7 +236,7 @@ jumpout:
             mObjSearcher = Nothing
             strWmiQuery = Nothing
         Catch ex As Exception
-            Globals.Messages.LogMessage(ex, Me.GetType.ToString & ".setUserList")
+            Globals.Messages.LogMessage(ex, Me.GetType.ToString & ".getUserList")
         End Try
     End Sub
 
@@ -331,7 +331,7 @@ jumpout:
     ''' pausing; it is remembered in SelectService even when it cannot pause, so RestartService can
     ''' still act on it.
     ''' </summary>
-    Public Sub StopService()
+    Public Sub PauseService()
         Dim services() As ServiceController
         Try
             services = ServiceController.GetServices(System.Environment.MachineName)
@@ -346,7 +346,7 @@ jumpout:
                 End If
             Next
         Catch ex As Exception
-            Globals.Messages.LogMessage(ex, Me.GetType.ToString & ".StopService")
+            Globals.Messages.LogMessage(ex, Me.GetType.ToString & ".PauseService")
         Finally
             services = Nothing
         End Try
@@ -359,7 +359,7 @@ jumpout:
         Try
             If Not IsNothing(SelectService) Then
                 ' ServiceController caches Status until Refresh is called, so this may still show
-                ' the state read in StopService before the pause took effect, which is why Running
+                ' the state read in PauseService before the pause took effect, which is why Running
                 ' also leads to Continue.
                 Select Case SelectService.Status
                     Case ServiceControllerStatus.Paused, ServiceControllerStatus.Running

@@ -89,7 +89,7 @@ Public Class frm_Settings
             End If
         Catch ex As Exception
             ' A registry failure is only logged, and the form stays open.
-            LogMessage(CObj(ex), Me.GetType().ToString & ".btn_Save_Click", LogStyles.Error, "valviRel")
+            LogMessage(ex, Me.GetType().ToString & ".btn_Save_Click", LogStyles.Error, "valviRel")
         Finally
             tmpReg = Nothing
         End Try
@@ -106,12 +106,12 @@ Public Class frm_Settings
             curLanguage = cbo_Language.SelectedValue.ToString()
             ' With useUserOverride False, the culture's default formats are used and the user's
             ' regional overrides are ignored.
-            System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(curLanguage.ToString().ToLower(), False)
+            System.Threading.Thread.CurrentThread.CurrentUICulture = New CultureInfo(curLanguage.ToLower(), False)
             dfi = DirectCast(System.Threading.Thread.CurrentThread.CurrentUICulture.GetFormat(GetType(DateTimeFormatInfo)), DateTimeFormatInfo)
             AssignTimeFormat(Me)
-            curReg.WriteRegKey("CurrentLanguage", CType(curLanguage, Object))
+            curReg.WriteRegKey("CurrentLanguage", curLanguage)
         Catch ex As Exception
-            LogMessage(CObj(ex), Me.GetType().ToString & ".cbo_Language_SelectedIndexChanged", LogStyles.Error, "valviRel")
+            LogMessage(ex, Me.GetType().ToString & ".cbo_Language_SelectedIndexChanged", LogStyles.Error, "valviRel")
         Finally
 
         End Try
@@ -143,7 +143,7 @@ Public Class frm_Settings
             cbo_Language.ValueMember = "ValueMember"
 
         Catch ex As Exception
-            LogMessage(CObj(ex), Me.GetType().ToString & ".setLanguages", LogStyles.Error, "valviRel")
+            LogMessage(ex, Me.GetType().ToString & ".setLanguages", LogStyles.Error, "valviRel")
         Finally
             lstLanguages = Nothing
         End Try
@@ -154,14 +154,14 @@ Public Class frm_Settings
     ''' Receives full culture names such as "fr-CA". The CultureInfo is built outside the Try, so an
     ''' unknown name throws to the caller, and only the DisplayName read is covered here.
     ''' </summary>
-    Public Function DisplayLanguage(ByVal twoLetter As String) As String
+    Public Function DisplayLanguage(ByVal cultureName As String) As String
 
-        Dim lng As New CultureInfo(twoLetter)
+        Dim lng As New CultureInfo(cultureName)
         Try
             Return lng.DisplayName
         Catch ex As Exception
-            LogMessage(CObj(ex), Me.GetType().ToString & ".setLanguages", LogStyles.Error, "valviRel")
-            Return twoLetter
+            LogMessage(ex, Me.GetType().ToString & ".DisplayLanguage", LogStyles.Error, "valviRel")
+            Return cultureName
         Finally
         End Try
 

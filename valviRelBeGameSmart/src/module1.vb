@@ -125,10 +125,9 @@ Module Module1
     ''' the loop still runs to 100, about one second at speed 10, and above 100 it is skipped.
     ''' </summary>
     Public Sub opacityEffect(ByVal thisForm As Form, ByVal Incrementation As Integer, ByVal speed As Integer, ByVal goHigher As Boolean)
-        Const DoIt As Boolean = True
         Try
             Dim index As Integer
-            If goHigher = Not DoIt Then
+            If Not goHigher Then
                 thisForm.Opacity = 1
                 thisForm.Show()
 
@@ -138,7 +137,7 @@ Module Module1
                 Next
 
                 thisForm.Opacity = 0
-            ElseIf goHigher = DoIt Then
+            ElseIf goHigher Then
                 thisForm.Opacity = 0
                 thisForm.Show()
 
