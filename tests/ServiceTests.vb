@@ -104,8 +104,8 @@ Public Class ServiceTests
         played.Add(Now.DayOfWeek, Today, Today.AddHours(23).AddMinutes(59), 120, True)
         played.Parent = New TestGame With {.Name = "MasterAdmin", .FileName = "MasterAdmin", .UserAccount = Account}
         played.Parent.Games.Add(played)
-        played.ProcessID = Process.GetProcessById(game.Id)
-        played.ProcessID.EnableRaisingEvents = True
+        played.AttachedProcess = Process.GetProcessById(game.Id)
+        played.AttachedProcess.EnableRaisingEvents = True
         played.Initialize()
         Return played
     End Function
@@ -170,7 +170,7 @@ Public Class ServiceTests
         Dim game As Process = Start("gamea.exe")
         Dim service As TestService = Scanned(game, "gamea", True)
         Dim attached As Game = Master(service).Games.Cast(Of Game).Single
-        Assert.Equal(game.Id, attached.ProcessID.Id)
+        Assert.Equal(game.Id, attached.AttachedProcess.Id)
         Assert.True(attached.isRunning)
         Assert.True(Master(service).isRunning)
         Assert.False(game.HasExited)
@@ -179,11 +179,11 @@ Public Class ServiceTests
         Assert.False(service.isProcessEqualUser("no-such-account", "gamea.exe", other))
 
         ' Ended with no other copy running: the next scan halts it, also without its Exited event.
-        attached.ProcessID = Process.GetProcessById(game.Id)
+        attached.AttachedProcess = Process.GetProcessById(game.Id)
         game.Kill()
         game.WaitForExit()
         service.getProcesses()
-        Assert.Null(attached.ProcessID)
+        Assert.Null(attached.AttachedProcess)
     End Sub
 
     <Fact>
@@ -224,7 +224,7 @@ Public Class ServiceTests
         Dim stamp As String() = CStr(masterKey.ReadRegKey("gamed")).Split("|"c)
         Assert.Equal(Today, CDate(stamp(0)).Date)
         Assert.Equal("5", stamp(1))
-        Assert.Null(played.ProcessID)
+        Assert.Null(played.AttachedProcess)
 
         Dim again As TestGame = Attached(Start("gamed.exe"), "gamed")
         Assert.Equal(5.0, again.MinutesPlayed)

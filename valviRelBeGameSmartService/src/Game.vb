@@ -29,7 +29,7 @@ Public Class Game
     ''' WithEvents wires the Exited and Disposed handlers below to whatever Process is assigned.
     ''' Exited is raised only if EnableRaisingEvents is set on that Process.
     ''' </summary>
-    Protected WithEvents _ProcessID As Process
+    Protected WithEvents _AttachedProcess As Process
     Protected _Schedules As Hashtable
     ''' <summary>
     ''' Held in minutes. The TimerInterval getter turns it into milliseconds, so the default 1
@@ -75,7 +75,7 @@ Public Class Game
     ''' Assigned only in Initialize. Every game writes its value under the same MasterAdmin key,
     ''' using its own Name as the value name.
     ''' </summary>
-    Dim tmpReg As valviRel.Tools.Globals.Registry
+    Dim masterAdminReg As valviRel.Tools.Globals.Registry
 
 
 #Region "Properties"
@@ -156,12 +156,12 @@ Public Class Game
         End Set
     End Property
 
-    Public Property ProcessID() As Process Implements iGame.ProcessID
+    Public Property AttachedProcess() As Process Implements iGame.AttachedProcess
         Get
-            Return _ProcessID
+            Return _AttachedProcess
         End Get
         Set(ByVal Value As Process)
-            _ProcessID = Value
+            _AttachedProcess = Value
         End Set
     End Property
 
@@ -175,16 +175,13 @@ Public Class Game
                 Return String.Empty
             End If
             Dim tmpFile As IO.FileInfo
-            Dim tmpStr As String
             Try
                 tmpFile = New IO.FileInfo(FileName)
-                tmpStr = tmpFile.Name.Substring(0, tmpFile.Name.Length - tmpFile.Extension.Length)
-                Return tmpStr
+                Return tmpFile.Name.Substring(0, tmpFile.Name.Length - tmpFile.Extension.Length)
             Catch ex As Exception
                 Return String.Empty
             Finally
                 tmpFile = Nothing
-                tmpStr = Nothing
             End Try
         End Get
     End Property
@@ -199,16 +196,13 @@ Public Class Game
                 Return String.Empty
             End If
             Dim tmpFile As IO.FileInfo
-            Dim tmpStr As String
             Try
                 tmpFile = New IO.FileInfo(FileName)
-                tmpStr = tmpFile.Name
-                Return tmpStr
+                Return tmpFile.Name
             Catch ex As Exception
                 Return String.Empty
             Finally
                 tmpFile = Nothing
-                tmpStr = Nothing
             End Try
         End Get
     End Property
@@ -296,7 +290,7 @@ Public Class Game
 
 
     ''' <summary>
-    ''' Leaves tmpReg unset and does not call Initialize. Before Halte or setTimeLimit can use
+    ''' Leaves masterAdminReg unset and does not call Initialize. Before Halte or setTimeLimit can use
     ''' the registry, Initialize must be called.
     ''' </summary>
     Public Sub New()
@@ -317,7 +311,7 @@ Public Class Game
     ''' </summary>
     Public Sub New(ByVal sName As String, _
                     ByVal sFileName As String, _
-                    ByVal pProcessID As Process, _
+                    ByVal pAttachedProcess As Process, _
                     ByVal hSchedules As Hashtable, _
                     ByVal iTimeNotice As Integer, _
                     ByVal iTimeSpend As Double, _
@@ -333,7 +327,7 @@ Public Class Game
 
         Name = sName
 
-        ProcessID = pProcessID
+        AttachedProcess = pAttachedProcess
 
         Schedules = hSchedules
 
@@ -358,11 +352,11 @@ Public Class Game
 
     ''' <summary>
     ''' Creates the registry helper, computes PlayUntil, kills the process if play is not
-    ''' allowed now, and then starts the timer. After a kill, ProcessID is Nothing, so Start
+    ''' allowed now, and then starts the timer. After a kill, AttachedProcess is Nothing, so Start
     ''' only starts a master.
     ''' </summary>
     Public Sub Initialize() Implements iGame.Initialize
-        tmpReg = New valviRel.Tools.Globals.Registry(LocalMachine, "Software", "ValtaRen", "valviRel GameTimeController\" & UserAccount & "\Applications\MasterAdmin")
+        masterAdminReg = New valviRel.Tools.Globals.Registry(LocalMachine, "Software", "ValtaRen", "valviRel GameTimeController\" & UserAccount & "\Applications\MasterAdmin")
         setTimeLimit()
 
         If Not isAllowed() Then
@@ -383,7 +377,7 @@ Public Class Game
                 ' A 0 here means "not yet restored". The default "now|0" makes a missing
                 ' registry value count as 0 minutes played today.
                 If TimeAllreadySpent = 0 Then
-                    Dim tmpStr As String = tmpReg.ReadRegKey(Name, CStr(Now) & "|0").ToString
+                    Dim tmpStr As String = masterAdminReg.ReadRegKey(Name, CStr(Now) & "|0").ToString
                     thisStamp = tmpStr.Split("|"c)
 
                     If thisStamp.Length > 0 Then
@@ -468,9 +462,9 @@ Public Class Game
         Try
             If Not isMaster Then
                 If Not Trim(FileName) = "" Then
-                    If Not IsNothing(ProcessID) Then
-                        ProcessID.Kill()
-                        ProcessID = Nothing
+                    If Not IsNothing(AttachedProcess) Then
+                        AttachedProcess.Kill()
+                        AttachedProcess = Nothing
                         Halte()
                     End If
                     Exit Sub
@@ -488,7 +482,7 @@ Public Class Game
             End If
 
         Catch ex As Exception
-            valviRel.Tools.Globals.Messages.LogMessage(ex, Me.GetType.ToString() & ".KillProces")
+            valviRel.Tools.Globals.Messages.LogMessage(ex, Me.GetType.ToString() & ".KillProcess")
         End Try
     End Sub
 
@@ -520,7 +514,7 @@ Public Class Game
     ''' TimeAllreadySpent.
     ''' </summary>
     Public Sub Start() Implements iGame.Start
-        If Not IsNothing(ProcessID) OrElse isMaster Then
+        If Not IsNothing(AttachedProcess) OrElse isMaster Then
             _StartTime = Now
             thisTimer.Enabled = True
             thisTimer.Start()
@@ -541,7 +535,7 @@ Public Class Game
             thisTimer.Enabled = False
             thisTimer.Stop()
 
-            tmpReg.WriteRegKey(Name, TimeStamp)
+            masterAdminReg.WriteRegKey(Name, TimeStamp)
 
             Dim tmpRunning As Boolean = False
 
@@ -560,7 +554,7 @@ Public Class Game
                 Parent.thisTimer.Enabled = False
                 Parent.thisTimer.Stop()
 
-                tmpReg.WriteRegKey(Parent.Name, Parent.TimeStamp)
+                masterAdminReg.WriteRegKey(Parent.Name, Parent.TimeStamp)
             End If
 
         Catch ex As Exception
@@ -586,7 +580,7 @@ Public Class Game
 
         'message afbeelden 
         If tmpDiff > 0 Then
-            drawTxt(ProcessID)
+            drawTxt(AttachedProcess)
 
             Return False
         End If
@@ -599,16 +593,16 @@ Public Class Game
     End Function
 
     ''' <summary>
-    ''' Both handlers clear ProcessID first, so that KillProcess and Start no longer see a
+    ''' Both handlers clear AttachedProcess first, so that KillProcess and Start no longer see a
     ''' process, and then record the time with Halte.
     ''' </summary>
-    Private Sub _ProcessID_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles _ProcessID.Disposed
-        ProcessID = Nothing
+    Private Sub _AttachedProcess_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles _AttachedProcess.Disposed
+        AttachedProcess = Nothing
         Halte()
     End Sub
 
-    Private Sub _ProcessID_Exited(ByVal sender As Object, ByVal e As System.EventArgs) Handles _ProcessID.Exited
-        ProcessID = Nothing
+    Private Sub _AttachedProcess_Exited(ByVal sender As Object, ByVal e As System.EventArgs) Handles _AttachedProcess.Exited
+        AttachedProcess = Nothing
         Halte()
     End Sub
 
@@ -621,9 +615,7 @@ Public Class Game
         Dim g As Graphics = Nothing
         Dim str As String = String.Empty
         Dim f As Font = New Font(FontFamily.GenericSansSerif, 18, FontStyle.Regular, GraphicsUnit.Point)
-        Dim b As SolidBrush = New SolidBrush(Color.Red)
-        Dim bounds As Rectangle = New Rectangle
-        bounds = Windows.Forms.Screen.PrimaryScreen.WorkingArea
+        Dim bounds As Rectangle = Windows.Forms.Screen.PrimaryScreen.WorkingArea
         format.Alignment = StringAlignment.Center
         format.FormatFlags = StringFormatFlags.NoWrap
         format.LineAlignment = StringAlignment.Center
@@ -654,7 +646,7 @@ Public Class Game
             System.Threading.Thread.Sleep(2000)
             If Not IsNothing(g) Then g.Dispose()
             ReleaseDC(IntPtr.Zero, desktopDC)
-            f.Dispose() : b.Dispose() : format.Dispose()
+            f.Dispose() : format.Dispose()
         End Try
 
 

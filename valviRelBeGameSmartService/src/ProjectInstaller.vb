@@ -139,7 +139,7 @@ Imports valviRel.Tools.Globals.Messages
         Dim mMoSearch As Management.ManagementObjectSearcher
         Dim mQuery As String
         Dim mReg As valviRel.Tools.Globals.Registry
-        Dim mRegGameTime As valviRel.Tools.Globals.Registry
+        Dim mRegMasterAdmin As valviRel.Tools.Globals.Registry
         Try
             ' Root key under HKLM\Software\ValtaRen. Every user gets a subkey of it named after
             ' the account.
@@ -161,7 +161,7 @@ Imports valviRel.Tools.Globals.Messages
 
             ' Deletes any subkey named Applications directly beneath the root, before the user
             ' keys are written.
-            removeRegApi(mReg)
+            removeRegApplications(mReg)
 
             For Each mUser In mCol
                 ' The name becomes part of every key path below, so null or empty names are
@@ -183,14 +183,14 @@ Imports valviRel.Tools.Globals.Messages
 
                         ' A second wrapper is aimed at this user's MasterAdmin key, so the values
                         ' below land there rather than at the root.
-                        mRegGameTime = New valviRel.Tools.Globals.Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", "valviRel GameTimeController\" & mUser("Name").ToString() & "\Applications\MasterAdmin")
-                        mRegGameTime.WriteRegKey("FileName", "MasterAdmin")
-                        mRegGameTime.WriteRegKey("FilePath", "MasterAdmin")
+                        mRegMasterAdmin = New valviRel.Tools.Globals.Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", "valviRel GameTimeController\" & mUser("Name").ToString() & "\Applications\MasterAdmin")
+                        mRegMasterAdmin.WriteRegKey("FileName", "MasterAdmin")
+                        mRegMasterAdmin.WriteRegKey("FilePath", "MasterAdmin")
                         ' RunEvery and TimeNotice are written as strings, not numbers.
-                        mRegGameTime.WriteRegKey("RunEvery", "1")
-                        mRegGameTime.WriteRegKey("TimeNotice", "3")
-                        mRegGameTime.WriteRegKey("Msg", "This application will close in $MINUTESLEFT$; minutes.")
-                        mRegGameTime = Nothing
+                        mRegMasterAdmin.WriteRegKey("RunEvery", "1")
+                        mRegMasterAdmin.WriteRegKey("TimeNotice", "3")
+                        mRegMasterAdmin.WriteRegKey("Msg", "This application will close in $MINUTESLEFT$; minutes.")
+                        mRegMasterAdmin = Nothing
 
                         ' Each day key gets identical defaults. setDefaultSchedule builds its own
                         ' wrapper from this path, which is relative to Software\ValtaRen.
@@ -255,18 +255,18 @@ Imports valviRel.Tools.Globals.Messages
     ''' Removes the Applications subtree, with everything under it, from the given key, and leaves
     ''' its other subkeys alone.
     ''' </summary>
-    Public Sub removeRegApi(ByVal RegistryPath As valviRel.Tools.Globals.Registry)
+    Public Sub removeRegApplications(ByVal RootKey As valviRel.Tools.Globals.Registry)
         Dim mVal As String
         Try
-            For Each mVal In RegistryPath.GetSubKeyList()
+            For Each mVal In RootKey.GetSubKeyList()
                 ' Both sides are lower-cased, so "APPLICATIONS" or "applications" also match.
                 If mVal.ToLower = "Applications".ToLower Then
-                    RegistryPath.DeleteSubKeyTree(mVal)
+                    RootKey.DeleteSubKeyTree(mVal)
                 End If
             Next
 
         Catch ex As Exception
-            Call LogMessage(ex, Me.GetType.ToString & ".removeRegApi", LogStyles.LogFile, "valviRel")
+            Call LogMessage(ex, Me.GetType.ToString & ".removeRegApplications", LogStyles.LogFile, "valviRel")
         End Try
     End Sub
 

@@ -232,20 +232,20 @@ Public Class Service1
 
                         tmpProcess = System.Diagnostics.Process.GetProcessesByName(tmpgame.ProcessName, Environment.MachineName)
                         ' An attached game is checked even when no process of its name is left.
-                        If tmpProcess.Length > 0 OrElse Not IsNothing(tmpgame.ProcessID) Then
+                        If tmpProcess.Length > 0 OrElse Not IsNothing(tmpgame.AttachedProcess) Then
                             ' Nothing means no process is attached yet.
-                            If IsNothing(tmpgame.ProcessID) Then
-                                ' ProcessID is a property passed ByRef, so VB copies the found
+                            If IsNothing(tmpgame.AttachedProcess) Then
+                                ' AttachedProcess is a property passed ByRef, so VB copies the found
                                 ' process back into it when the call returns.
-                                If isProcessEqualUser(tmpSearch.Key.ToString, tmpgame.ProcessExec, tmpgame.ProcessID) Then
+                                If isProcessEqualUser(tmpSearch.Key.ToString, tmpgame.ProcessExec, tmpgame.AttachedProcess) Then
 
                                     ' Needed for the Process to raise its Exited event.
-                                    tmpgame.ProcessID.EnableRaisingEvents = True
+                                    tmpgame.AttachedProcess.EnableRaisingEvents = True
                                     tmpgame.Initialize()
 
-                                    ' Initialize may leave ProcessID empty, in which case the
+                                    ' Initialize may leave AttachedProcess empty, in which case the
                                     ' master is not started.
-                                    If Not IsNothing(tmpgame.ProcessID) Then
+                                    If Not IsNothing(tmpgame.AttachedProcess) Then
                                         If Not CType(tmpSearch.Value, Game).isRunning Then
                                             CType(tmpSearch.Value, Game).Initialize()
                                         End If
@@ -254,10 +254,10 @@ Public Class Service1
                                 End If
                             Else
 
-                                If tmpgame.ProcessID.HasExited Then
-                                    ' Clearing ProcessID lets a later tick attach a fresh instance
+                                If tmpgame.AttachedProcess.HasExited Then
+                                    ' Clearing AttachedProcess lets a later tick attach a fresh instance
                                     ' of the same game.
-                                    tmpgame.ProcessID = Nothing
+                                    tmpgame.AttachedProcess = Nothing
                                     tmpgame.Halte()
 
                                 End If
@@ -292,9 +292,9 @@ Public Class Service1
     Public Sub OpenFromRegistry(ByVal RegistryPath As String, ByVal allGames As Boolean)
 
         Dim CurrentUserReg, ApplicationRegistry As Registry
-        Dim UserApplications, Applications, ApplicationSchedules As Hashtable
+        Dim UserApplications As Hashtable
         Dim tmpvalue As IDictionaryEnumerator
-        Dim sPlayNow, sPlayTo As DateTime
+        Dim timeValue, readTime As DateTime
 
         Try
             Dim appRegistry As New Registry(Microsoft.Win32.Registry.LocalMachine, "Software", "ValtaRen", RegistryPath)
@@ -366,26 +366,26 @@ Public Class Service1
 
                                     ' Only the time of day is kept, rebased onto the load date: a
                                     ' stored 18:30:00 read on a given day gives that day at
-                                    ' 18:30:00. A value that is not a date leaves sPlayNow at
+                                    ' 18:30:00. A value that is not a date leaves timeValue at
                                     ' Nothing, which is Date.MinValue.
                                     If IsDate(scheduleReg.ReadRegKey(sKey)) Then
-                                        sPlayTo = CType(scheduleReg.ReadRegKey(sKey), Date)
-                                        sPlayNow = New DateTime(Year(Now), Month(Now), Day(Now), Hour(sPlayTo), Minute(sPlayTo), Second(sPlayTo))
+                                        readTime = CType(scheduleReg.ReadRegKey(sKey), Date)
+                                        timeValue = New DateTime(Year(Now), Month(Now), Day(Now), Hour(readTime), Minute(readTime), Second(readTime))
 
                                     End If
-                                    myAppSchedule.PlayFrom = sPlayNow
-                                    sPlayTo = Nothing
-                                    sPlayNow = Nothing
+                                    myAppSchedule.PlayFrom = timeValue
+                                    readTime = Nothing
+                                    timeValue = Nothing
 
 
                                 Case "To"
                                     If IsDate(scheduleReg.ReadRegKey(sKey)) Then
-                                        sPlayTo = CType(scheduleReg.ReadRegKey(sKey), Date)
-                                        sPlayNow = New DateTime(Year(Now), Month(Now), Day(Now), Hour(sPlayTo), Minute(sPlayTo), Second(sPlayTo))
+                                        readTime = CType(scheduleReg.ReadRegKey(sKey), Date)
+                                        timeValue = New DateTime(Year(Now), Month(Now), Day(Now), Hour(readTime), Minute(readTime), Second(readTime))
                                     End If
-                                    myAppSchedule.PlayTo = sPlayNow
-                                    sPlayTo = Nothing
-                                    sPlayNow = Nothing
+                                    myAppSchedule.PlayTo = timeValue
+                                    readTime = Nothing
+                                    timeValue = Nothing
 
                                 Case "TimeLimit"
 
@@ -408,7 +408,6 @@ Public Class Service1
 
                 Next
 
-                myMasterApp = New Game
                 ' The lookup is case-sensitive and returns Nothing when no entry has that exact
                 ' key.
                 myMasterApp = CType(UserApplications("MasterAdmin"), Game)
@@ -436,7 +435,6 @@ Public Class Service1
                 End If
 
             Next
-            Applications = Nothing
 
             ' Reached only when the whole load succeeds; after a failed first load, no scanning
             ' runs.
@@ -486,7 +484,7 @@ Public Class Service1
         Try
             Dim RegVal As New Registry(Microsoft.Win32.Registry.LocalMachine, "SYSTEM\CurrentControlSet", "Services", "GameTime")
             Dim ServRegValStart, ServRegValType As Object
-            Dim Serv_Start As Integer = 272
+            Dim Serv_Type As Integer = 272
             ServRegValStart = RegVal.ReadRegKey("Start", Nothing)
             ServRegValType = RegVal.ReadRegKey("Type", Nothing)
 
@@ -498,8 +496,8 @@ Public Class Service1
             End If
 
             If Not IsNothing(ServRegValType) Then
-                If ServRegValType <> Serv_Start Then
-                    RegVal.WriteRegKey("Type", 272)
+                If ServRegValType <> Serv_Type Then
+                    RegVal.WriteRegKey("Type", Serv_Type)
                 End If
             End If
 
@@ -514,10 +512,10 @@ Public Class Service1
 
     ''' <summary>
     ''' Lists every process through WMI, asks each one for its owner, and returns the first whose
-    ''' executable name matches case-insensitively and whose owner's user name equals usrac; the
+    ''' executable name matches case-insensitively and whose owner's user name equals UserAccount; the
     ''' owner's domain is not compared. It returns False when there is no match or on any error.
     ''' </summary>
-    Public Function isProcessEqualUser(ByVal usrac As String, ByVal ProcessName As String, ByRef ReturnProcess As Process) As Boolean
+    Public Function isProcessEqualUser(ByVal UserAccount As String, ByVal ProcessName As String, ByRef ReturnProcess As Process) As Boolean
         Dim query As ManagementObjectSearcher
         Dim queryCol As ManagementObjectCollection
         Dim proc As ManagementObject
@@ -534,7 +532,7 @@ Public Class Service1
                 ' Win32_Process Name includes the extension, for example "game.exe", so it is
                 ' compared against the full executable name.
                 If proc.Item("Name").tolower = ProcessName.ToLower Then
-                    If OutParams(0) = usrac Then
+                    If OutParams(0) = UserAccount Then
                         ' If the process has exited since the query, GetProcessById throws; the
                         ' Catch then returns False, and the next tick tries again.
                         ReturnProcess = System.Diagnostics.Process.GetProcessById(proc.Item("ProcessId"), System.Environment.MachineName)

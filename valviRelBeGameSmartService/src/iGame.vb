@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Contract shared by a tracked game and its per-user master: the master lists its child games
-''' in Games, each child points back through Parent, ProcessID holds the attached process,
+''' in Games, each child points back through Parent, AttachedProcess holds the attached process,
 ''' Initialize starts tracking once a process is found and Halte stops it after that process
 ''' exits.
 ''' </summary>
@@ -8,7 +8,7 @@ Public Interface iGame
     Property Name() As String
     Property FileName() As String
     Property UserAccount() As String
-    Property ProcessID() As Diagnostics.Process
+    Property AttachedProcess() As Diagnostics.Process
     ReadOnly Property ProcessName() As String
     Property Schedules() As Hashtable
     Property TimeNotice() As Integer
