@@ -168,7 +168,6 @@ Partial Public Class frm_Main
 
 #Region " Declarations "
 
-    Private mPos As Boolean
     ''' <summary>
     ''' SelectService holds a System.ServiceProcess.ServiceController and is Nothing until something
     ''' assigns it, so any use has to allow for Nothing.

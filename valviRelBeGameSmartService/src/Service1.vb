@@ -119,7 +119,6 @@ Public Class Service1
     ''' game is checked.
     ''' </summary>
     Public tmpProcess() As Process
-    Private WithEvents SelectProcess As Process
     ''' <summary>
     ''' Maps a user account name to that user's master Game, whose Games list holds the child games
     ''' being watched; OpenFromRegistry replaces it on every load.
@@ -265,7 +264,6 @@ Public Class Service1
                             End If
                         End If
                         tmpProcess = Nothing
-                        SelectProcess = Nothing
                     Next
 
                 End If

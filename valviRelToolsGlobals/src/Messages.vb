@@ -247,7 +247,7 @@ Public Module Messages
     Private Sub DeleteViewEventLog(ByVal LogName As String)
         ' The following may cause a security exception for not running as an admin. Note: You need 
         ' to create a new event log once and then call it from normal users without issue.
-        Dim Permission As New EventLogPermission, create2Log As New EventLog
+        Dim Permission As New EventLogPermission
         Try
             Permission.Demand()
             If Exists(LogName) Then
@@ -264,7 +264,7 @@ Public Module Messages
         Catch ex As Exception
             LogErrorToLogFolder(ex, "Global.Messages.DeleteViewEventLog")
         Finally
-            create2Log = Nothing : Permission = Nothing
+            Permission = Nothing
         End Try
     End Sub
 
@@ -308,7 +308,7 @@ Public Module Messages
                 If SourceExists(Source) Then create2Log.Clear()
             End If
         Catch ex As Exception
-            LogErrorToLogFolder(ex, "Global.Messages.CreateViewEventLog")
+            LogErrorToLogFolder(ex, "Global.Messages.ClearEventLogs")
         Finally
             create2Log = Nothing : Permission = Nothing
         End Try
