@@ -56,7 +56,6 @@ Public Class Game
     ''' setTimeLimit fails and logs instead.
     ''' </summary>
     Protected _PlayUntil As Date = DateAdd(DateInterval.Hour, 6, Now)
-    Dim _Schedule As GameSchedulePerDay
     Protected _MessageAlert As String = ""
 
     Protected _StartTime As Date = Now
